@@ -321,11 +321,13 @@ Partial Class Reports_Report_ProductDetailInFlexible
 
         ' Dates in the query string override the radio choice and need both keys. QueryString
         ' lookup ignores case, so "fromDate" and "fromdate" find the same value. The text is
-        ' converted with the current culture, and dtTo is used as given, without adding a day.
+        ' converted with the current culture. As in the date-range branch, the end moves forward one
+        ' day after the header is built, so the whole to-date is covered.
         If ((Request.QueryString("fromDate") IsNot Nothing) And (Request.QueryString("todate") IsNot Nothing)) Then
             dtFrom = Request.QueryString("fromdate")
             dtTo = Request.QueryString("toDate")
             strHeaderText = strHeaderText & "(" & dtFrom.ToString("dd MMMM yyyy", displayInvc) & "-" & dtTo.ToString("dd MMMM yyyy", displayInvc) & ")"
+            dtTo = dtTo.AddDays(1)
         Else
             If (optDaily.Checked) Then
                 Try
