@@ -34,8 +34,8 @@ Namespace ReportModule
             dtResult.TableName = "SaleReportByProduct"
             dtResult.Columns.Add("Price", GetType(Decimal), "IIF(Qty = 0, 0, Amount / Qty)")
             dtResult.Columns.Add("NetAmount", GetType(Decimal), "Amount - Discount")
-            dtResult.Columns.Add("Profit", GetType(Decimal), "Amount - Discount - Cost")
-            dtResult.Columns.Add("TotalAmount", GetType(Decimal), "Amount - Discount + Tax + ServiceCharge")
+            dtResult.Columns.Add("Profit", GetType(Decimal), "NetAmount - Cost")
+            dtResult.Columns.Add("TotalAmount", GetType(Decimal), "NetAmount + Tax + ServiceCharge")
             dsReport.Tables.Add(dtResult)
 
             ' The figures in the order of the page's column headings; the two profit columns only
