@@ -1,5 +1,3 @@
-Imports System.Globalization
-
 Namespace BackOfficeSettingSQL
     Public Class BackOfficeSettingWebUtil
         Public Shared Sub SetDisplayDayCombo(ByVal cboDay As DropDownList, ByVal dtLang As DataTable, ByVal langID As Integer, ByVal cultureString As String)

@@ -1,4 +1,3 @@
-Imports System.IO
 Imports POSMySQL.POSControl
 
 Namespace POSBackOfficeReport

@@ -1,5 +1,3 @@
-Imports System.IO
-
 Namespace POSMySQL.POSControl
     Public Class CDBUtil
         ''' <summary>
