@@ -293,29 +293,25 @@ Partial Class Reports_Report_ProductDetailInFlexible
         Dim selShopID As String = ""
         Dim selShopList As String = ""
         Dim intCount As Integer = 0
-        ' Shop IDs for the report come only from the checkbox list, as a comma-space list such as
-        ' "3, 7", or "-1" when nothing is ticked.
+        Dim bolSelAllShop As Boolean
+        Dim bolSelMultipleShop As Boolean
+        ' Shop IDs for the report come from the shown shop control, the combo or the checkbox list,
+        ' as a comma-space list such as "3, 7", or "-1" when nothing is chosen.
+        GetSelectShopIDAndName(selShopID, selShopList, bolSelAllShop, bolSelMultipleShop)
         For i As Integer = 0 To chklShopInfo.Items.Count - 1
             If (chklShopInfo.Items(i).Selected) Then
-                selShopID += chklShopInfo.Items(i).Value & ", "
-                selShopList += chklShopInfo.Items(i).Text & ", "
                 intCount += 1
             End If
         Next
-        If (selShopID = "") Then
-            selShopID = "-1"
-        Else
-            selShopID = Mid(selShopID, 1, Len(selShopID) - 2)
-        End If
 
         Dim strHeaderText As String = POSBackOfficeReport.BackOfficeReport.GetLanguageText(dtSaleReportLangData, 15, strLangColumnName, "Sale Report By Product of")
-        ' The "All Shop" label is used when every entry is ticked. An empty list with nothing
-        ' ticked also matches, because 0 equals 0.
-        If (intCount = chklShopInfo.Items.Count) Then
+        ' The "All Shop" label is used when "All Shops" is chosen in the combo or every entry of the
+        ' list is ticked. An empty list with nothing ticked also matches, because 0 equals 0.
+        If ((ShowShopInfoCombo.Visible And bolSelAllShop) Or intCount = chklShopInfo.Items.Count) Then
             strHeaderText = strHeaderText & POSBackOfficeReport.BackOfficeReport.GetLanguageText(dtSaleReportLangData, 70, strLangColumnName, "All Shop")
         Else
             If (selShopList <> "") Then
-                strHeaderText = strHeaderText & Mid(selShopList, 1, Len(selShopList) - 2)
+                strHeaderText = strHeaderText & selShopList
             End If
         End If
 
@@ -479,9 +475,9 @@ Partial Class Reports_Report_ProductDetailInFlexible
         ' The time is the web server's local clock.
         Dim FileName As String = "ProductDetailInSet" & Date.Now.ToString("yyyyMMdd_HHmmss", invc) & ".xls"
         ' Upper-casing both sides makes the removal ignore case. The resulting path is all upper
-        ' case, with "StyleSheet\admin.css" appended.
-        Dim strStyleSheet As String = Replace(UCase(Path.GetDirectoryName(Request.ServerVariables("PATH_TRANSLATED"))), UCase("LinkOtherSystemReports"), "") &
-            "StyleSheet\" & "admin.css"
+        ' case, joined with "StyleSheet\admin.css".
+        Dim strStyleSheet As String = Path.Combine(Replace(UCase(Path.GetDirectoryName(Request.ServerVariables("PATH_TRANSLATED"))), UCase("LinkOtherSystemReports"), ""),
+            "StyleSheet\" & "admin.css")
         Dim strCharset As String = GetExportCharSetWhenExportToExcel()
         ' This exports whatever the last Generate Report stored in the session.
         Util.ExportData(Session("ReportResult"), FileName, strStyleSheet, strCharset, -1)

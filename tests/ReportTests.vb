@@ -36,6 +36,16 @@ Public Class ReportTests
         Assert.Equal("4", page.TotalQty())
         page.Post("chklShopInfo$0=11", "ReportDate=optDaily", "cmdDisplayReport=Generate")
         Assert.Equal("3", page.TotalQty())
+        ' Without master shops the shop is chosen in the combo.
+        Site.Execute("UPDATE BackOfficeSetting SET SettingValue = @p0 WHERE SettingName = @p1", "0", "IsDisplayShopByMasterShop")
+        Try
+            page = New Site()
+            page.Post("cboShopInfo=12", "ReportDate=optDaily", "cboDailDay=15", "cboDailyMonth=3", "cboDailyYear=2026", "cmdDisplayReport=Generate")
+            Assert.Contains("Sale Report By Product of Silom(15 March 2026)", page.Html)
+            Assert.Equal("1", page.TotalQty())
+        Finally
+            Site.Execute("UPDATE BackOfficeSetting SET SettingValue = @p0 WHERE SettingName = @p1", "1", "IsDisplayShopByMasterShop")
+        End Try
     End Sub
 
     <Fact>
