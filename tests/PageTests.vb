@@ -29,13 +29,13 @@ Public Class PageTests
 
     <Fact>
     Public Sub WithoutMasterShopsTheShopsFillTheComboWithTheFirstShopSelected()
-        Site.Execute("UPDATE BackOfficeSetting SET SettingValue = @p0 WHERE SettingName = @p1", "0", "IsDisplayShopByMasterShop")
+        Site.DisplayShopByMasterShop("0")
         Try
             Dim html As String = New Site().Html
             Assert.Matches("<option value=""0"">----- All Shops -----</option>\s*<option selected=""selected"" value=""11"">Siam Square</option>", html)
             Assert.DoesNotContain("chklMasterShop", html)
         Finally
-            Site.Execute("UPDATE BackOfficeSetting SET SettingValue = @p0 WHERE SettingName = @p1", "1", "IsDisplayShopByMasterShop")
+            Site.DisplayShopByMasterShop("1")
         End Try
     End Sub
 End Class

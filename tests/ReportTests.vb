@@ -37,14 +37,14 @@ Public Class ReportTests
         page.Post("chklShopInfo$0=11", "ReportDate=optDaily", "cmdDisplayReport=Generate")
         Assert.Equal("3", page.TotalQty())
         ' Without master shops the shop is chosen in the combo.
-        Site.Execute("UPDATE BackOfficeSetting SET SettingValue = @p0 WHERE SettingName = @p1", "0", "IsDisplayShopByMasterShop")
+        Site.DisplayShopByMasterShop("0")
         Try
             page = New Site()
             page.Post("cboShopInfo=12", "ReportDate=optDaily", "cboDailDay=15", "cboDailyMonth=3", "cboDailyYear=2026", "cmdDisplayReport=Generate")
             Assert.Contains("Sale Report By Product of Silom(15 March 2026)", page.Html)
             Assert.Equal("1", page.TotalQty())
         Finally
-            Site.Execute("UPDATE BackOfficeSetting SET SettingValue = @p0 WHERE SettingName = @p1", "1", "IsDisplayShopByMasterShop")
+            Site.DisplayShopByMasterShop("1")
         End Try
     End Sub
 

@@ -36,4 +36,8 @@ Public Class Site
             objDB.List(strSQL, objCnn, values)
         End Using
     End Sub
+    ''' <summary>"1" lists the shops by master shop in check lists, "0" in one combo.</summary>
+    Public Shared Sub DisplayShopByMasterShop(ByVal value As String)
+        Execute("UPDATE BackOfficeSetting SET SettingValue = @p0 WHERE SettingName = @p1", value, "IsDisplayShopByMasterShop")
+    End Sub
 End Class
