@@ -118,12 +118,10 @@ Partial Class Reports_Report_ProductDetailInFlexible
         Dim XMLChildName As Integer = 202
 
         Dim reportLangID As Integer
-        Dim strPath As String
 
         If (Session("LangID") Is Nothing) Then
             Session("LangID") = 1
         End If
-        strPath = "lang" & Session("LangID").ToString
 
         dtLangData = POSBackOfficeReport.BackOfficeReport.GetLanguageDataTable(PhysicalFilePath, LangFileName, CStr(XMLChildName), 1)
         reportLangID = 6
@@ -389,16 +387,11 @@ Partial Class Reports_Report_ProductDetailInFlexible
         ' The header table is built before the body. Both are joined into the export string below.
         CreateReportTableHeader()
 
-        Dim selDateStr As String = "", selDateStrType As String = ""
-        Dim objReport As New POSBackOfficeReport.BackOfficeReport
-
         Dim langPath As String = Util.GetLangPath(Request.PhysicalApplicationPath)
-        Dim strResult As String
         Dim objReportModule As New ReportModule.ReportV6
         Dim dsReport As New DataSet, dsGraph As New DataSet
         Dim dtSummary As New DataTable
         Dim arrParam() As String = {}
-        Dim iCount As Integer = 1
         ' Dates are passed to the report as MySQL-formatted text.
         Dim dtFromDateMySQL As String = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(dtFrom)
         Dim dtToDateMySQL As String = pRoMiSeUtil.pRoMiSeUtil.FormatDateForMySQL(dtTo)
